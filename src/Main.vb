@@ -29,7 +29,7 @@ Public Class Main
     Private Sub Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         txt_logbox.AppendText("Installer for " & product_title & " Load complete" & Environment.NewLine)
         temp_path = System.IO.Path.GetTempPath & "temp_ralsavik\"
-        current_path = New System.Uri(IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.CodeBase)).LocalPath
+        current_path = IO.Path.GetDirectoryName(New System.Uri(System.Reflection.Assembly.GetExecutingAssembly.CodeBase).LocalPath)
     End Sub
     '+++++++++Main Form Shown
     Private Sub frm_main_load_shown(sender As Object, e As EventArgs) Handles MyBase.Shown
@@ -187,8 +187,8 @@ Public Class Main
     ''' tag gets a trailing backslash.
     ''' </summary>
     Public Function replacetags(ByVal value As String)
-        Dim appurl As Uri = New Uri(IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.CodeBase))
-        Dim appfilepath As String = appurl.LocalPath
+        Dim appurl As Uri = New Uri(System.Reflection.Assembly.GetExecutingAssembly.CodeBase)
+        Dim appfilepath As String = IO.Path.GetDirectoryName(appurl.LocalPath)
 
         value = value.Replace("%APPFILEPATH%", appfilepath & "\")
         value = value.Replace("%STEAMINSTALLFOLDER%", steaminstallpath)
