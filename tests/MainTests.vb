@@ -119,4 +119,14 @@ Public Class MainTests
                              Environment.NewLine & New String("-"c, 124) & Environment.NewLine, window.txt_logbox.Text)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ContactIconOpensContactDialogModally()
+        Run(Sub(window)
+                GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(window.PictureBox1, {EventArgs.Empty})
+                'The click returns only once the dialog has been closed.
+                Assert.Equal({"contactform"}, dialogs)
+                Assert.True(window.Visible)
+            End Sub)
+    End Sub
 End Class
