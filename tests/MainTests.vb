@@ -129,4 +129,43 @@ Public Class MainTests
                 Assert.True(window.Visible)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub InstallRunsShippedActionsOnSteamFolder()
+        Dim nested = Path.Combine(common, "Other", "sub", "save.old")
+        Directory.CreateDirectory(Path.GetDirectoryName(nested))
+        File.WriteAllText(nested, "")
+        Run(Sub(window)
+                window.Button1.PerformClick()
+                Assert.Contains("There are 5 Actions to run.", window.txt_logbox.Text)
+                Assert.EndsWith("Install complete.", window.txt_logbox.Text)
+                Assert.False(window.Button1.Enabled)
+            End Sub)
+        Dim product = Path.Combine(common, "ZaldaTo")
+        Assert.Equal("ZaldaTo files." & vbLf, File.ReadAllText(Path.Combine(product, "ZaldaTo.txt")))
+        Assert.Equal("installed=1" & vbLf, File.ReadAllText(Path.Combine(product, "ZaldaTo.cfg")))
+        Using zip = Ionic.Zip.ZipFile.Read(Path.Combine(product, "backup.zip"))
+            Assert.Equal({"ZaldaTo.old", "ZaldaTo.txt"}, zip.EntryFileNames.OrderBy(Function(n) n))
+        End Using
+        Assert.False(Directory.Exists(Path.Combine(product, "backup")))
+        Assert.Empty(Directory.GetFiles(common, "*.old", SearchOption.AllDirectories))
+        Assert.Empty(dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub InstallGoesOnPastMissingCopySourceAndStopsAtThrowingAction()
+        WriteData(shippeddata.Substring(0, shippeddata.IndexOf("<Actions>")) &
+            "<Actions><action actiontype=""copyfile"" src=""%APPFILEPATH%Data\none.cfg"" dest=""%STEAMINSTALLFOLDER%none.cfg"" />" &
+            "<action actiontype=""copyfile"" src=""%APPFILEPATH%Data\ZaldaTo.cfg"" dest=""%STEAMINSTALLFOLDER%a.cfg"" />" &
+            "<action actiontype=""extract"" src=""%APPFILEPATH%Data\none.zip"" dest=""%STEAMINSTALLFOLDER%"" />" &
+            "<action actiontype=""copyfile"" src=""%APPFILEPATH%Data\ZaldaTo.cfg"" dest=""%STEAMINSTALLFOLDER%b.cfg"" /></Actions></Installer>")
+        Run(Sub(window)
+                window.Button1.PerformClick()
+                Assert.Contains("Running action 3 -> extract file Something went wrong during install.", window.txt_logbox.Text)
+                Assert.DoesNotContain("Install complete.", window.txt_logbox.Text)
+            End Sub)
+        Assert.StartsWith("Failed to find the file", Assert.Single(dialogs))
+        Assert.True(File.Exists(Path.Combine(common, "a.cfg")))
+        Assert.False(File.Exists(Path.Combine(common, "b.cfg")))
+    End Sub
 End Class
