@@ -53,8 +53,9 @@ Public Class Main
 
             ' The XML is kept in xmdata because the install button reads the Actions from it. If
             ' loading fails here, every install attempt fails at the first node lookup.
-            Dim xmlstream As New FileStream(current_path & "\Data\Loader_data.xml", System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            xmdata.Load(xmlstream)
+            Using xmlstream As New FileStream(current_path & "\Data\Loader_data.xml", System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                xmdata.Load(xmlstream)
+            End Using
 
             Dim rootdata As XmlNode = xmdata.SelectSingleNode("Installer")
             Dim xdn As XmlNode = rootdata.SelectSingleNode("productdata")

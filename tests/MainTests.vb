@@ -71,10 +71,7 @@ Public Class MainTests
         Run(Sub() Application.Run(ZaldaTo.My.MyProject.Forms.Main), act)
     End Sub
 
-    'Main leaves the data file open until its stream is collected.
     Private Sub WriteData(text As String)
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
         File.WriteAllText(datafile, text)
     End Sub
 
