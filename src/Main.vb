@@ -87,13 +87,13 @@ Public Class Main
             ' Nothing in this handler enables the button again, even after an error, so the
             ' actions run at most once per launch.
             Button1.Enabled = False
-            ' ChildNodes also counts XML comments. A comment has no Attributes, so it throws and
-            ' stops all later actions.
+            ' ChildNodes also counts XML comments. A comment has no Attributes, so it is skipped.
             txt_logbox.AppendText("There are " & arrayactions.ChildNodes.Count & " Actions to run." & Environment.NewLine)
             For i As Integer = 0 To arrayactions.ChildNodes.Count - 1
 
 
                 Dim act As XmlNode = arrayactions.ChildNodes.Item(i)
+                If act.NodeType = XmlNodeType.Comment Then Continue For
 
                 Dim atype As String = act.Attributes("actiontype").Value()
 
