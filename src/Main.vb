@@ -81,8 +81,6 @@ Public Class Main
         Try
             RootData = xmdata.SelectSingleNode("Installer")
 
-            Dim xdn As XmlNode = RootData.SelectSingleNode("productdata")
-
             Dim arrayactions As XmlNode = RootData.SelectSingleNode("Actions")
             ' Nothing in this handler enables the button again, even after an error, so the
             ' actions run at most once per launch.
