@@ -144,18 +144,18 @@ Public Class Main
                 ElseIf atype = "createzip" Then
                     ' For createzip, "loc" is the folder to pack and "src" is the zip file to
                     ' write.
-                    Dim srcfile As String = act.Attributes("loc").Value()
+                    Dim srcfolder As String = act.Attributes("loc").Value()
                     Dim destfile As String = act.Attributes("src").Value()
 
                     txt_logbox.AppendText("-> create zip file.")
                     Using zpro As New ZipFile
-                        zpro.AddDirectory(replacetags(srcfile), String.Empty)
+                        zpro.AddDirectory(replacetags(srcfolder), String.Empty)
                         zpro.Save(replacetags(destfile))
                         zpro.Dispose()
                     End Using
                     ' The source folder is deleted only after Save returns. An exception skips
                     ' this step, so the folder is left in place.
-                    deleteFile(replacetags(srcfile))
+                    deleteFolder(replacetags(srcfolder))
 
                 ElseIf atype = "deletefile" Then
 
@@ -198,14 +198,14 @@ Public Class Main
     ''' Files are deleted first so the non-recursive Directory.Delete finds the folder empty. A
     ''' missing path does nothing.
     ''' </summary>
-    Private Sub deleteFile(ByVal path As String)
+    Private Sub deleteFolder(ByVal path As String)
         If IO.Directory.Exists(path) Then
             For Each file As String In System.IO.Directory.GetFiles(path)
                 System.IO.File.Delete(file)
 
             Next
             For Each subDirectory As String In System.IO.Directory.GetDirectories(path)
-                deleteFile(subDirectory)
+                deleteFolder(subDirectory)
 
 
             Next subDirectory
